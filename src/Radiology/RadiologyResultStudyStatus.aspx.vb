@@ -240,7 +240,7 @@ Partial Class Radiology_RadiologyResultStudyStatus
                 If cond.ToString.Trim.Length > 0 Then
                     cond.Append(" and BMC_PRIORITY='H'")
                 Else
-                    cond.Append(" BMC_PRIORITY='Y'")
+                    cond.Append(" BMC_PRIORITY='H'")
                 End If
                 _genFn.RunScript(Me, "$('.HPSub').addClass('SummaryActive');", True)
             ElseIf radOp.Checked = True Then

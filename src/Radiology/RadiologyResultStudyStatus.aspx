@@ -1,5 +1,5 @@
 <%@ Page Language="VB" MasterPageFile="~/Radiology/RadiologyMaster.master" AutoEventWireup="false"
-    CodeFile="RadiologyResultStudyStatus.aspx.vb" Inherits="Radiology_RadiologyResultStudyStatus"
+    CodeBehind="RadiologyResultStudyStatus.aspx.vb" Inherits="Radiology_RadiologyResultStudyStatus"
     Title="" %>
 
 <%@ Register Src="~/UIComponents/Alerts.ascx" TagPrefix="UC1" TagName="Alerts" %>
@@ -108,6 +108,64 @@
             });
         }
     </script>
+    <style type="text/css">
+        #<%=divRadiologist.ClientID%> { position: fixed; top: 15%; left: 25%; width: 50% !important; height: auto !important; z-index: 60; background: #fff; border: 1px solid #999; }
+    </style>
+    <script type="text/javascript">
+        function RefreshList() { $('#<%=btnshow.ClientID%>').click(); }
+        // Total lists every study again.
+        function tellClickedDivTot() { $('#<%=radTotal.ClientID%>').prop('checked', true); RefreshList(); }
+        // A procedure group of the selector is Active while its checkbox is checked.
+        function ChanegActive() {
+            $('.divNurseStationSel li').each(function () { $(this).children('a').toggleClass('Active', $(this).find(':checkbox').prop('checked')); });
+        }
+        // Puts a radiologist that LoadAjax found into the assigned-radiologist filter.
+        function InsertRadiolgist(name, code) {
+            $('#<%=txtAssignedDr.ClientID%>').val(name);
+            $('#<%=hdnAssihnedDr.ClientID%>').val(code);
+        }
+        // Calls a page method of this page with a JSON body; done gets its answer.
+        function CallPageMethod(name, data, done) {
+            $.ajax({ type: 'POST', url: 'RadiologyResultStudyStatus.aspx/' + name, contentType: 'application/json; charset=utf-8',
+                data: JSON.stringify(data), dataType: 'json', success: function (r) { done(r.d); } });
+        }
+        $(document).on('click', '.SummaryMain.Type', function () { $(this).find(':radio').prop('checked', true); RefreshList(); })
+            .on('click', '#<%=btnSearch.ClientID%>', RefreshList)
+            .on('click', '#BTNprocedure', function () {
+                var codes = $('#<%=hdnNSCode.ClientID%>').val().split(',');
+                if (codes[0] != '') $('.divNurseStationSel li').each(function () { $(this).find(':checkbox').prop('checked', $.inArray($(this).attr('data-nscode'), codes) >= 0); });
+                ChanegActive();
+                $('.divNurseStationSel').show();
+            })
+            .on('change', '.divNurseStationSel li :checkbox', ChanegActive)
+            .on('change', '#ChkAll', function () { $('.divNurseStationSel li :checkbox').prop('checked', this.checked); ChanegActive(); })
+            .on('click', '#btnNurseClose, #imgNurseClose', function () { $('.divNurseStationSel').hide(); })
+            .on('click', '#btnNurseOk', function () {
+                $('#<%=hdnNSCode.ClientID%>').val($('.divNurseStationSel li').filter(function () { return $(this).find(':checkbox').prop('checked'); })
+                    .map(function () { return $(this).attr('data-nscode'); }).get().join(','));
+                $('.divNurseStationSel').hide();
+                RefreshList();
+            })
+            .on('click', '.btnAssign', function () {
+                var row = $(this), study = { docode: '', bmcslno: row.attr('data-bmcslno'), bmccnt: row.attr('data-bmccnt'), pdcode: row.attr('data-pdcode') };
+                CallPageMethod('LoadRadiologist', study, function (table) {
+                    $('#<%=divRadiologist.ClientID%>').data('study', study).empty()
+                        .append($('<b/>').text(row.attr('data-desc') + ' - ' + row.attr('data-bmno')), table,
+                            '<input type="button" class="NewButton" id="btnAssignSave" value="Save" /> <input type="button" class="NewButton" id="btnAssignClose" value="Close" />')
+                        .show();
+                });
+            })
+            .on('change', '#tblradAssignDr .ChkAll', function () { $('#tblradAssignDr .chkDoctor').prop('checked', this.checked); })
+            .on('click', '#btnAssignClose', function () { $('#<%=divRadiologist.ClientID%>').hide(); })
+            .on('click', '#btnAssignSave', function () {
+                var dialog = $('#<%=divRadiologist.ClientID%>');
+                var codes = dialog.find('.chkDoctor:checked').map(function () { return $(this).attr('data-docode'); }).get();
+                CallPageMethod('AssignStudy', $.extend({ paramData: { RadiologistDetails: codes.join('~')} }, dialog.data('study')), function (answer) {
+                    ShowError(answer == 'Success' ? 'info' : 'Warning', answer);
+                    if (answer == 'Success') { dialog.hide(); RefreshList(); }
+                });
+            });
+    </script>
 </asp:Content>
 <asp:Content ID="Content2" ContentPlaceHolderID="ContentPlaceHolder1" runat="Server">
 
@@ -141,7 +199,6 @@
                     <input type="checkbox" runat="server" id="chkUnAssigned" style="margin-right: 5px; vertical-align: middle;"/><label for="ContentPlaceHolder1_chkUnAssigned" style="font-weight: bold;cursor:pointer" >Unassigned Order</label>
                     <label class="clsAssignedDr" style="font-weight: bold;margin-left:20px;">Assigned Radiologist</label><input style="margin-left:5px;" type="text" id="txtAssignedDr" runat="server" class="clsAssignedDr" /><input type="hidden" id="hdnAssihnedDr" runat="server" />  </div>
                     
-                </div>
                 <div style="background-color: rgb(228, 228, 228); line-height: 30px; font-size: 14px;
                     padding-left: 10px; color: rgb(6, 54, 82);">
                     <select id="cmbWiseSelection" runat="server" class="Search" style="width: 12%;" tabindex="4">
@@ -172,6 +229,7 @@
                     <asp:Image ID="btnSearch" runat="server" Style="top: 8px;" ImageUrl="~/img/search.png"
                         CssClass="NewButton" AccessKey="R" TabIndex="11" ToolTip="Search [Alt+R]">
                     </asp:Image>
+                    <input type="button" id="BTNprocedure" class="NewButton" value="Procedure Groups" />
                     <div id="divNurseStationSel" runat="server" class="LGShadow  divNurseStationSel" style="left: 9px; display: none;">
                         </div>
                             <input type="hidden" runat="server" id="hdnNSCode" />
@@ -181,14 +239,20 @@
                             <input type="text" runat="server" class="AdvContent Search" id="txtTestName" placeholder="Test Name" />
                         </div>
                     </div>
-                </div>
                 
                 <div id="DivContent"  style="overflow-y: auto; box-sizing: border-box;">
                     <div class="LGBorder LGShadow" style="padding: 1px; box-sizing: border-box;" id="DivRepeater"
                         runat="server">
                         <asp:Repeater ID="RptResultEntryDetails" runat="server">
                             <HeaderTemplate>
-                                
+                                <table class="tblResultEntryDetails" cellspacing="0" cellpadding="3" style="width: 100%;">
+                                    <thead>
+                                        <tr>
+                                            <th>Sl#</th><th>Patient ID</th><th>Patient Name</th><th class="OrdrActnce">Work Order</th><th>Bill#</th><th>Bill Date</th>
+                                            <th>Procedure</th><th>Remarks</th><th>Priority</th><th>Radiologist</th><th>Select</th>
+                                        </tr>
+                                    </thead>
+                                    <tbody>
                             </HeaderTemplate>
                             <ItemTemplate>
                                 <tr>
@@ -341,7 +405,6 @@
                 </div>
               
              
-            </div>
             
             <iframe id="PrintFrameForEntryPage" style="width: 100%; display: none"></iframe>
             <iframe id="divTrSummary" runat="server" style="border-style: none; border-color: inherit;
