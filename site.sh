@@ -1,6 +1,6 @@
 #!/bin/bash
 # Builds and serves the study status page on this machine (see README.md).
-#   bash site.sh test    installs what the machine lacks, builds, starts everything and runs the tests
+#   bash site.sh test    installs what the machine lacks, builds, starts everything, runs the tests and stops it again
 #   bash site.sh start   installs and builds, starts PostgreSQL (schema and sample rows), the ASP.NET host and nginx on 127.0.0.1
 #   bash site.sh stop
 set -e
@@ -54,7 +54,7 @@ http {
     }
 }
 CONF
-    nginx -c $RUN/nginx.conf
+    nginx -c $RUN/nginx.conf </dev/null >/dev/null 2>>$RUN/nginx.log
     for i in $(seq 90); do curl -sf -o /dev/null http://127.0.0.1:$PORT/Login.aspx && break; sleep 2; done
     echo "Open http://127.0.0.1:$PORT/Radiology/RadiologyResultStudyStatus.aspx?Module=RAD and sign in as ANNA (or BEN, DINA)."
 }
@@ -64,6 +64,7 @@ case "$1" in
     stop) stop ;;
     test)
         deps; build; start
+        trap stop EXIT
         dotnet build tests/Tests.vbproj -nologo -v q
         mono "${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe" tests/bin/Tests.dll -noshadow ;;
     *) echo "usage: bash site.sh start|stop|test"; exit 2 ;;
