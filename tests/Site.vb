@@ -58,14 +58,14 @@ Public Class Site
     End Function
 
     ''' <summary>Posts the UpdatePanel back as a partial postback of the control named target, from the last whole page, with fields changed by the pairs of
-    ''' a name's end (as txtFdate or ctl01$chkSelect) and a value; Nothing drops the field. Html is then the answer.</summary>
+    ''' a name's end (as txtFdate or RptResultEntryDetails$ctl01$chkSelect) and a value. Html is then the answer.</summary>
     Public Function PostBack(target As String, ParamArray changes() As String) As String
         Dim form = Fields()
         For i = 0 To changes.Length - 1 Step 2
             Dim ending = "$" & changes(i)
             Dim name = form.Keys.FirstOrDefault(Function(k) k.EndsWith(ending))
             If name Is Nothing Then name = "ctl00$ContentPlaceHolder1$" & changes(i)
-            If changes(i + 1) Is Nothing Then form.Remove(name) Else form(name) = changes(i + 1)
+            form(name) = changes(i + 1)
         Next
         target = "ctl00$ContentPlaceHolder1$" & target
         form("__EVENTTARGET") = target
@@ -80,16 +80,19 @@ Public Class Site
         Return json.Deserialize(Of Dictionary(Of String, String))(Send(PagePath & "/" & name, json.Serialize(parameters), "application/json; charset=utf-8"))("d")
     End Function
 
-    ''' <summary>The worklist's rows as bill/procedure.</summary>
-    Public Function Rows() As String()
-        Return Regex.Matches(Html, "\$hidPdcode""[^>]*value=""([^""]*)""[^>]*>\s*<input[^>]*\$hidBMNO""[^>]*value=""([^""]*)""").
-            Cast(Of Match)().Select(Function(m) m.Groups(2).Value & "/" & m.Groups(1).Value).ToArray()
+    ''' <summary>The worklist's rows: the repeater item (as RptResultEntryDetails$ctl02), the procedure and the bill.</summary>
+    Private Function RowMatches() As IEnumerable(Of Match)
+        Return Regex.Matches(Html, "\$(RptResultEntryDetails\$ctl\d+)\$hidPdcode""[^>]*value=""([^""]*)""[^>]*>\s*<input[^>]*\$hidBMNO""[^>]*value=""([^""]*)""").Cast(Of Match)()
     End Function
 
-    ''' <summary>The repeater item name of the row (as RptResultEntryDetails$ctl02), to tick its Select box.</summary>
+    ''' <summary>The worklist's rows as bill/procedure.</summary>
+    Public Function Rows() As String()
+        Return RowMatches().Select(Function(m) m.Groups(3).Value & "/" & m.Groups(2).Value).ToArray()
+    End Function
+
+    ''' <summary>The repeater item name of the row given as bill/procedure, to tick its Select box.</summary>
     Public Function RowItem(row As String) As String
-        Dim parts = row.Split("/"c)
-        Return Regex.Match(Html, "\$(RptResultEntryDetails\$ctl\d+)\$hidPdcode""[^>]*value=""" & parts(1) & """[^>]*>\s*<input[^>]*\$hidBMNO""[^>]*value=""" & parts(0) & """").Groups(1).Value
+        Return RowMatches().First(Function(m) m.Groups(3).Value & "/" & m.Groups(2).Value = row).Groups(1).Value
     End Function
 
     ''' <summary>The text of the element whose id ends in the name.</summary>
