@@ -146,6 +146,7 @@
                 $('.divNurseStationSel').hide();
                 RefreshList();
             })
+            .on('click', '#btnRemarkVal', function () { $(this).children('#flayoutDiv').toggle(); })
             .on('click', '.btnAssign', function () {
                 var row = $(this), study = { docode: '', bmcslno: row.attr('data-bmcslno'), bmccnt: row.attr('data-bmccnt'), pdcode: row.attr('data-pdcode') };
                 CallPageMethod('LoadRadiologist', study, function (table) {
