@@ -505,6 +505,7 @@ Partial Class Radiology_RadiologyResultStudyStatus
         Catch ex As Exception
 
             genFn.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & Web.HttpContext.Current.Request.RawUrl, ex, "", "")
+            genFn.RunScript(Me, "ShowError('Error', 'Failed to Process');", False)
         End Try
     End Sub
 
