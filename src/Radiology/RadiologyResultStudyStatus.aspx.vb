@@ -55,14 +55,10 @@ Partial Class Radiology_RadiologyResultStudyStatus
         Dim strTmp As String = ""
         Dim classval As String = ""
         Dim checkedval As String = ""
-        strTmp = ""
-        classval = ""
-        Dim dtrrow As DataRow()
         Dim dtr As DataRow
         Dim Count As Integer
-        Dim dtProcGroups As New DataTable
+        Dim dtProcGroups As DataTable
 
-        dtProcGroups.Clear()
         Count = 0
 
 
@@ -115,11 +111,8 @@ Partial Class Radiology_RadiologyResultStudyStatus
         Dim radioparam As RadiologyParameterDTO
         Dim statusparam As String
         Dim orderBy As String
-        Dim strpriority As String
-        Dim strCAT As String
         Try
             RadiologyBLL = New RadiologyBLL
-            dt = New DataTable
             If _genFn.ConvertToDate(txtFdate.Value.Trim, frdate, "dd/MM/yyyy") = False Then Throw New Exception("Invalid From Date")
             If _genFn.ConvertToDate(txtTdate.Value.Trim, tdate, "dd/MM/yyyy") = False Then Throw New Exception("Invalid To Date")
             strgroupcode = ""
@@ -154,10 +147,7 @@ Partial Class Radiology_RadiologyResultStudyStatus
             If strgroupcode.Trim.Length <= 0 Then
                 _genFn.RunScript(Me, "ShowError('Warning','Procedure Group Not Found ');$('#BTNprocedure').focus();", True)
             End If
-            radioparam = New RadiologyParameterDTO
             radioparam = RadiologyBLL.GetRadiologyParaMeterSettings(Session("HoCode"), Session("OutletCode"))
-            dt.Clear()
-            statusparam = "N"
 
             If chkAssigned.Checked = True Then
                 statusparam = "Y"
@@ -349,15 +339,10 @@ Partial Class Radiology_RadiologyResultStudyStatus
     Public Shared Function LoadRadiologist(ByVal docode As String, ByVal bmcslno As String, ByVal bmccnt As String, ByVal pdcode As String) As String
         Dim genFn As New GenFunction
         Try
-            Dim doctorBLL As DoctorBLL
             Dim dtRadiologist As DataTable
             Dim dtRadiologistExist As DataTable
-            Dim dtAssigned As DataTable
             Dim RadiologyBLL As RadiologyBLL
             Dim strmLoadRadiologist As New StringBuilder
-            dtRadiologist = New DataTable
-            dtAssigned = New DataTable
-            doctorBLL = New DoctorBLL
             RadiologyBLL = New RadiologyBLL
             dtRadiologistExist = New DataTable
             dtRadiologist = RadiologyBLL.GetMarkedRadiologists(HttpContext.Current.Session("UserCode"), Web.HttpContext.Current.Session("HoCode"), "")
@@ -407,11 +392,9 @@ Partial Class Radiology_RadiologyResultStudyStatus
     Public Shared Function AssignStudy(ByVal paramData As Dictionary(Of String, String), ByVal docode As String, ByVal bmcslno As String, ByVal bmccnt As String, ByVal pdcode As String) As String
         Dim genFn As New GenFunction
         Dim res As String
-        Dim resultvalue As Integer
         Dim list As New List(Of AssignStudy)
-        resultvalue = 0
         Try
-            Dim radDoctorList = paramData("RadiologistDetails").ToString
+            Dim radDoctorList = paramData("RadiologistDetails")
             Dim radDoctor As String()
             radDoctor = radDoctorList.Split("~")
             Dim ach As New ArrayList()
@@ -420,10 +403,8 @@ Partial Class Radiology_RadiologyResultStudyStatus
                     ach.Add(item)
                 End If
             Next
-            Dim f1 As Integer
             Dim back As String
             For Each i In ach
-                f1 = f1 + 1
                 back = (i.ToString).Substring(0, 1)
                 If back = "," Then
                     i = i.ToString.Remove(0, 1)
@@ -434,7 +415,6 @@ Partial Class Radiology_RadiologyResultStudyStatus
                 list.Add(newdate)
             Next
             Dim result1 As Object
-            result1 = New Object
             result1 = (New RadiologyBLL).AssignStudy(list, docode, bmcslno, bmccnt, pdcode)
             If TypeOf result1 Is Boolean Then
                 'Its successfully got saved. Display the successful message. 
@@ -464,8 +444,6 @@ Partial Class Radiology_RadiologyResultStudyStatus
             Dim radioorderBll As New RadiologyBLL
 
             With RptResultEntryDetails
-                Dim selcheck As Boolean = False
-                Dim cnt As Integer = 0
                 For index = 0 To .Items.Count - 1
                     If (DirectCast(.Items(index).FindControl("chkSelect"), HtmlInputCheckBox).Checked = True) Then
 
@@ -478,7 +456,6 @@ Partial Class Radiology_RadiologyResultStudyStatus
                         radiologyorderacceptance.pdcode = Trim(DirectCast(.Items(index).FindControl("hidPdcode"), HtmlInputHidden).Value)
                         radiologyorderacceptance.User = Trim(Session("UserCode"))
                         radiologyorderacceptanceList.Add(radiologyorderacceptance)
-                        itemSelected = True
                     End If
                 Next
 
@@ -529,12 +506,8 @@ Partial Class Radiology_RadiologyResultStudyStatus
     End Sub
     <WebMethod()> _
     Public Shared Function LoadAjax(ByVal paramData As Dictionary(Of String, String)) As String
-        Dim labbll As New LabResultBLL
-        Dim dt As New DataTable
+        Dim dt As DataTable
         Dim sb As New StringBuilder
-        Dim [getType] As String
-        sb.Append("")
-        [getType] = ""
         Try
             If Len(Web.HttpContext.Current.Session("UserCode")) <= 0 Then
                 sb.AppendLine("<Ul>")
