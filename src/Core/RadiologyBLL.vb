@@ -22,7 +22,7 @@ Namespace Cylaza.Sysatro.CAS.Core
                             "type", categoryType, "filter", filter)
         End Function
 
-        Public Function GetRadiologyParaMeterSettings(hoCode As String, outletCode As String) As RadiologyParameterDTO
+        Public Function GetRadiologyParameterSettings(hoCode As String, outletCode As String) As RadiologyParameterDTO
             Dim dt = Db.Table("SELECT order_accept_req, show_procedure FROM outlets WHERE ho_code = @ho AND ou_code = @ou", "ho", hoCode, "ou", outletCode)
             Return New RadiologyParameterDTO With {.orderAcceptenceRequResultEntry = dt.Rows(0)("order_accept_req"), .ShowProcedure = dt.Rows(0)("show_procedure")}
         End Function

@@ -147,7 +147,7 @@ Partial Class Radiology_RadiologyResultStudyStatus
             If strgroupcode.Trim.Length <= 0 Then
                 _genFn.RunScript(Me, "ShowError('Warning','Procedure Group Not Found ');$('#BTNprocedure').focus();", True)
             End If
-            radioparam = RadiologyBLL.GetRadiologyParaMeterSettings(Session("HoCode"), Session("OutletCode"))
+            radioparam = RadiologyBLL.GetRadiologyParameterSettings(Session("HoCode"), Session("OutletCode"))
 
             If chkAssigned.Checked = True Then
                 statusparam = "Y"
@@ -317,20 +317,20 @@ Partial Class Radiology_RadiologyResultStudyStatus
     End Function
     Sub FocuscmbWiseSelection()
         Me.cmbWiseSelection.SelectedIndex = -1
-        Dim lstITem As ListItem
+        Dim lstItem As ListItem
 
         Dim lst As String = "BW,PW,WW"
         If Not IsNothing(Request("SearchSelection")) Then
             If lst.Contains(Request("SearchSelection")) Then
-                lstITem = Me.cmbWiseSelection.Items.FindByValue(Request("SearchSelection").Trim)
+                lstItem = Me.cmbWiseSelection.Items.FindByValue(Request("SearchSelection").Trim)
             Else
-                lstITem = Me.cmbWiseSelection.Items.FindByValue("BW")
+                lstItem = Me.cmbWiseSelection.Items.FindByValue("BW")
             End If
         Else
-            lstITem = Me.cmbWiseSelection.Items.FindByValue("BW")
+            lstItem = Me.cmbWiseSelection.Items.FindByValue("BW")
         End If
-        Me.cmbWiseSelection.Items.FindByText(lstITem.ToString).Selected = True
-        Me.txtID.Attributes.Add("placeholder", lstITem.ToString)
+        Me.cmbWiseSelection.Items.FindByText(lstItem.ToString).Selected = True
+        Me.txtID.Attributes.Add("placeholder", lstItem.ToString)
         Me.txtID.Focus()
 
     End Sub
@@ -397,34 +397,34 @@ Partial Class Radiology_RadiologyResultStudyStatus
             Dim radDoctorList = paramData("RadiologistDetails")
             Dim radDoctor As String()
             radDoctor = radDoctorList.Split("~")
-            Dim ach As New ArrayList()
+            Dim doctorEntries As New ArrayList()
             For Each item As String In radDoctor
                 If item <> "" Then
-                    ach.Add(item)
+                    doctorEntries.Add(item)
                 End If
             Next
-            Dim back As String
-            For Each i In ach
-                back = (i.ToString).Substring(0, 1)
-                If back = "," Then
+            Dim firstChar As String
+            For Each i In doctorEntries
+                firstChar = (i.ToString).Substring(0, 1)
+                If firstChar = "," Then
                     i = i.ToString.Remove(0, 1)
                 End If
                 Dim doctorParts() As String = (i).Split(",")
-                Dim newdate As New AssignStudy()
-                newdate.DO_CODE = doctorParts(0)
-                list.Add(newdate)
+                Dim radiologist As New AssignStudy()
+                radiologist.DO_CODE = doctorParts(0)
+                list.Add(radiologist)
             Next
-            Dim result1 As Object
-            result1 = (New RadiologyBLL).AssignStudy(list, docode, bmcslno, bmccnt, pdcode)
-            If TypeOf result1 Is Boolean Then
+            Dim result As Object
+            result = (New RadiologyBLL).AssignStudy(list, docode, bmcslno, bmccnt, pdcode)
+            If TypeOf result Is Boolean Then
                 'Its successfully got saved. Display the successful message. 
-                If CBool(result1) = True Then
+                If CBool(result) = True Then
                     res = "Success"
                 Else
                     res = "Failure"
                 End If
             Else
-                res = CStr(result1)
+                res = CStr(result)
             End If
 
             Return res
@@ -463,10 +463,10 @@ Partial Class Radiology_RadiologyResultStudyStatus
 
             If (itemSelected = True) Then
 
-                Dim mtbyn As Boolean
-                mtbyn = radioorderBll.UpdateStudyStatus(radiologyorderacceptanceList)
+                Dim saved As Boolean
+                saved = radioorderBll.UpdateStudyStatus(radiologyorderacceptanceList)
 
-                If (mtbyn = True) Then
+                If (saved = True) Then
 
                     genFn.RunScript(Me, "ShowError('info', 'Data Saved successfully');", False)
 
